@@ -293,7 +293,7 @@ Public Class sediStartForm
         Next i
 
         Dim webClient As New System.Net.WebClient
-        Dim result As String = webClient.DownloadString("https://www.recovery-service.example/scripts/hiddis-pass-recovery.pl?email=" & Uri.EscapeDataString(eml) & "&np=" & Uri.EscapeDataString(newPass))
+        Dim result As String = webClient.DownloadString(sysCore.adoptHTTPS_urlForWinXP("https://www.recovery-service.example/scripts/hiddis-pass-recovery.pl?email=" & Uri.EscapeDataString(eml) & "&np=" & Uri.EscapeDataString(newPass)))
 
         panelHide(panelProcessing, Me)
         panelShow(panelAskPassword, Me)
