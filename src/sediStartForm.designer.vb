@@ -294,7 +294,6 @@ Partial Class sediStartForm
         Me.changeLanguageLink.TabIndex = 16
         Me.changeLanguageLink.TabStop = True
         Me.changeLanguageLink.Text = "...lang"
-        Me.changeLanguageLink.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
         'LinkLabel6
         '
@@ -331,7 +330,7 @@ Partial Class sediStartForm
         Me.Label1.Font = New System.Drawing.Font("Arial", 72.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.Label1.Location = New System.Drawing.Point(469, 32)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(128, 107)
+        Me.Label1.Size = New System.Drawing.Size(128, 120)
         Me.Label1.TabIndex = 4
         Me.Label1.Text = "X"
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.TopRight
@@ -383,7 +382,6 @@ Partial Class sediStartForm
         Me.LinkLabel4.TabIndex = 9
         Me.LinkLabel4.TabStop = True
         Me.LinkLabel4.Text = "open disks: DFG"
-        Me.LinkLabel4.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
         'LinkLabel2
         '
