@@ -60,20 +60,18 @@ Module sysCore
     End Sub
 
     Private Sub protocol10() 'language choice
-        Dim languageForm As New Form With {.Text = JupiterSettings.softwareTitle, .AutoSize = True, .FormBorderStyle = FormBorderStyle.FixedDialog, .MaximizeBox = False, .MinimizeBox = False, .StartPosition = FormStartPosition.CenterScreen}
-        Dim languageList As New FlowLayoutPanel With {.AutoSize = True, .FlowDirection = FlowDirection.TopDown, .Padding = New Padding(20)}
-        languageForm.Controls.Add(languageList)
-
+        Dim languageForm As New Form With {.Text = JupiterSettings.softwareTitle, .FormBorderStyle = FormBorderStyle.FixedDialog, .MaximizeBox = False, .MinimizeBox = False, .StartPosition = FormStartPosition.CenterScreen}
         For Each line As String In File.ReadAllLines(translationsFile())
             If Not line.Trim().StartsWith("[") Then Continue For
             Dim code As String = line.Trim().Trim("["c, "]"c)
-            Dim languageButton As New Button With {.Text = langNameConvertor(code), .Width = 200, .Height = 30}
+            Dim languageButton As New Button With {.Text = langNameConvertor(code), .Location = New Point(20, 20 + 40 * languageForm.Controls.Count), .Size = New Size(200, 30)}
             AddHandler languageButton.Click, Sub()
                                                  sSave("Language", code, "")
                                                  languageForm.Close()
                                              End Sub
-            languageList.Controls.Add(languageButton)
+            languageForm.Controls.Add(languageButton)
         Next
+        languageForm.ClientSize = New Size(240, 30 + 40 * languageForm.Controls.Count)
         languageForm.ShowDialog()
 
         Process.Start(Application.ExecutablePath)
