@@ -5,10 +5,7 @@ Public Class languageTests
 
     <Fact>
     Public Sub languageChoice_bringsTheWindowBackInTheChosenLanguage()
-        Dim disk As String = testEnvironment.root & "/home/.config/hiddis/disk"
-        Directory.CreateDirectory(disk)
-        File.WriteAllText(disk & "/Desktop.ini", "[SYSTEM]" & vbLf & "MAIN=abcd" & vbLf)
-
+        makeProgramDisk()
         Using program As Process = startProgram("protocol10")
             Assert.True(clickWindow("Русский"))
             Assert.True(program.WaitForExit(30000))

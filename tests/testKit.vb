@@ -134,8 +134,19 @@ Public MustInherit Class testKit
         Next
         Dim start As New ProcessStartInfo("mono", """" & app & "/hiddis.exe"" " & arguments) With {.UseShellExecute = False}
         start.EnvironmentVariables("HOME") = testEnvironment.root & "/home"
+        start.EnvironmentVariables("XDG_CONFIG_HOME") = testEnvironment.root & "/home/.config"
         start.EnvironmentVariables("LANG") = "C"
         Return Process.Start(start)
+    End Function
+
+    ''' <summary>
+    ''' The disk of a program started by startProgram, with a password.
+    ''' </summary>
+    Protected Function makeProgramDisk() As String
+        Dim disk As String = testEnvironment.root & "/home/.config/hiddis/disk"
+        Directory.CreateDirectory(disk)
+        File.WriteAllText(disk & "/Desktop.ini", "[SYSTEM]" & vbLf & "MAIN=abcd" & vbLf)
+        Return disk
     End Function
 
     ''' <summary>

@@ -97,9 +97,7 @@ Public Class windowTests
 
     <Fact>
     Public Sub reset_threeYesDeleteTheDiskAndEndTheProgram()
-        Dim disk As String = testEnvironment.root & "/home/.config/hiddis/disk"
-        Directory.CreateDirectory(disk)
-        File.WriteAllText(disk & "/Desktop.ini", "[SYSTEM]" & vbLf & "MAIN=abcd" & vbLf)
+        Dim disk As String = makeProgramDisk()
         File.WriteAllText(disk & "/secret.txt", "secret")
 
         Using program As Process = startProgram("")
