@@ -9,6 +9,25 @@ Module secretDisk
         End If
     End Sub
 
+    ''' <summary>
+    ''' What Desktop.ini keeps in place of a password: "PBKDF2:salt:key" (SHA-256, Base64), with a new salt unless one is given.
+    ''' </summary>
+    Public Function secretDisk_passwordHash(password As String, Optional salt As String = Nothing) As String
+        Using pbkdf2 As Security.Cryptography.Rfc2898DeriveBytes = If(salt Is Nothing,
+                New Security.Cryptography.Rfc2898DeriveBytes(password, 16, 100000, Security.Cryptography.HashAlgorithmName.SHA256),
+                New Security.Cryptography.Rfc2898DeriveBytes(password, Convert.FromBase64String(salt), 100000, Security.Cryptography.HashAlgorithmName.SHA256))
+            Return "PBKDF2:" & Convert.ToBase64String(pbkdf2.Salt) & ":" & Convert.ToBase64String(pbkdf2.GetBytes(32))
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Whether the password is the saved one; one that an earlier version saved in clear is compared as it is.
+    ''' </summary>
+    Public Function secretDisk_passwordMatches(password As String, saved As String) As Boolean
+        If Not saved.StartsWith("PBKDF2:") Then Return password = saved
+        Return secretDisk_passwordHash(password, saved.Split(":"c)(1)) = saved
+    End Function
+
     Public Sub secretDisk_superWarning()
         MsgBox(getTranslation("131"), MsgBoxStyle.Exclamation, JupiterSettings.softwareTitle)
     End Sub

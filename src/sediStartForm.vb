@@ -140,7 +140,7 @@ Public Class sediStartForm
             Exit Sub
         End If
 
-        writeINI("SYSTEM", "MAIN", TextBox2.Text, SD_Folder & "\" & SD_Partition & "\Desktop.ini")
+        writeINI("SYSTEM", "MAIN", secretDisk_passwordHash(TextBox2.Text), SD_Folder & "\" & SD_Partition & "\Desktop.ini")
         writeINI("SYSTEM", "EML", LCase(TextBox4.Text), SD_Folder & "\" & SD_Partition & "\Desktop.ini")
         SetAttr(SD_Folder & "\" & SD_Partition & "\Desktop.ini", FileAttribute.Hidden Or FileAttribute.System)
 
@@ -154,7 +154,7 @@ Public Class sediStartForm
         If Len(eml) = 0 Then
             panelShow(panelDiskOperations, Me)
         Else
-            If eml <> TextBox1.Text Then
+            If Not secretDisk_passwordMatches(TextBox1.Text, eml) Then
                 MsgBox(getTranslation("118"), MsgBoxStyle.Critical, JupiterSettings.softwareTitle)
                 End 'EXIT APP
             Else
@@ -299,7 +299,7 @@ Public Class sediStartForm
         panelShow(panelAskPassword, Me)
 
         If result.IndexOf("[OK]") > -1 Then
-            writeINI("SYSTEM", "MAIN", newPass, SD_Folder & "\" & SD_Partition & "\Desktop.ini")
+            writeINI("SYSTEM", "MAIN", secretDisk_passwordHash(newPass), SD_Folder & "\" & SD_Partition & "\Desktop.ini")
             MsgBox(getTranslation("141"), MsgBoxStyle.Information, JupiterSettings.softwareTitle)
         Else
             MsgBox(result, MsgBoxStyle.Exclamation, JupiterSettings.softwareTitle)

@@ -49,7 +49,7 @@ Public Class webTests
 
         Dim newPassword As String = File.ReadAllText(testEnvironment.webData & "/outbox/me@example.org.txt")
         Assert.Matches("^\d{7}$", newPassword)
-        Assert.Equal(newPassword, readINI("SYSTEM", "MAIN", diskIni, ""))
+        Assert.DoesNotContain(newPassword, File.ReadAllText(diskIni))
         form.TextBox1.Text = newPassword
         form.Button4.PerformClick()
         Assert.True(form.panelDiskOperations.Visible)

@@ -46,7 +46,7 @@ Public Class windowTests
         form.TextBox3.Text = "abcd"
         form.TextBox4.Text = "Me@Example.ORG"
         form.Button3.PerformClick()
-        Assert.Equal("abcd", readINI("SYSTEM", "MAIN", diskIni, ""))
+        Assert.DoesNotContain("abcd", File.ReadAllText(diskIni))
         Assert.Equal("me@example.org", readINI("SYSTEM", "EML", diskIni, ""))
         Assert.True(form.panelDiskOperations.Visible)
 
@@ -54,7 +54,13 @@ Public Class windowTests
         form.TextBox2.Text = "wxyz"
         form.TextBox3.Text = "wxyz"
         form.Button3.PerformClick()
-        Assert.Equal("wxyz", readINI("SYSTEM", "MAIN", diskIni, ""))
+        Assert.DoesNotContain("wxyz", File.ReadAllText(diskIni))
+
+        startForm()
+        Assert.True(form.panelAskPassword.Visible)
+        form.TextBox1.Text = "wxyz"
+        form.Button4.PerformClick()
+        Assert.True(form.panelDiskOperations.Visible)
     End Sub
 
     <Fact>
