@@ -292,8 +292,14 @@ Public Class sediStartForm
             Application.DoEvents()
         Next i
 
-        Dim webClient As New System.Net.WebClient
-        Dim result As String = webClient.DownloadString(sysCore.adoptHTTPS_urlForWinXP("https://www.recovery-service.example/scripts/hiddis-pass-recovery.pl?email=" & Uri.EscapeDataString(eml) & "&np=" & Uri.EscapeDataString(newPass)))
+        Dim result As String
+        Using webClient As New System.Net.WebClient
+            Try
+                result = webClient.DownloadString(sysCore.adoptHTTPS_urlForWinXP("https://www.recovery-service.example/scripts/hiddis-pass-recovery.pl?email=" & Uri.EscapeDataString(eml) & "&np=" & Uri.EscapeDataString(newPass)))
+            Catch ex As Net.WebException
+                result = ex.Message
+            End Try
+        End Using
 
         panelHide(panelProcessing, Me)
         panelShow(panelAskPassword, Me)

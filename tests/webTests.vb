@@ -56,13 +56,23 @@ Public Class webTests
     End Sub
 
     <Fact>
-    Public Sub passwordRecovery_withoutOrWithARefusedAddress_changesNothing()
+    Public Sub passwordRecovery_withoutOrWithARefusedAddressOrWithTheServerUnreachable_changesNothing()
         makeDisk("abcd", "")
         startForm()
         Assert.Equal({getTranslation("140")}, answering(Sub() clickLink(form.LinkLabel7)))
 
         writeINI("SYSTEM", "EML", "nobody", diskIni)
         Assert.Equal({"Invalid e-mail address"}, answering(Sub() clickLink(form.LinkLabel7)))
+
+        Dim webServer As String = Environment.GetEnvironmentVariable("HIDDIS_WEB_SERVER")
+        Environment.SetEnvironmentVariable("HIDDIS_WEB_SERVER", "http://127.0.0.1:1")
+        Try
+            Assert.Single(answering(Sub() clickLink(form.LinkLabel7)))
+        Finally
+            Environment.SetEnvironmentVariable("HIDDIS_WEB_SERVER", webServer)
+        End Try
+        Assert.True(form.panelAskPassword.Visible)
+        Assert.False(form.panelProcessing.Visible)
         Assert.Equal("abcd", readINI("SYSTEM", "MAIN", diskIni, ""))
         Assert.False(Directory.Exists(testEnvironment.webData & "/outbox"))
     End Sub
