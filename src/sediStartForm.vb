@@ -5,9 +5,8 @@ Public Class sediStartForm
     Dim currentLetter As String = "X"
     Dim letters As String = "CDEFGHIJKLMNOPQRSTUVWXYZ"
 
-    Private Sub startFormTest_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim testInt As Boolean = sysInitialization(Me)
-        If testInt Then
+    Private Sub sediStartForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        If sysInitialization(Me) Then
             Me.Close()
         Else
             postInitialization(Me)
@@ -89,7 +88,7 @@ Public Class sediStartForm
         currentLetter = Label1.Text
         sSave("CurrentLetter", currentLetter, "")
 
-        Dim openDisk_result As Boolean = secretDisk_openDisk(currentLetter)
+        secretDisk_openDisk(currentLetter)
 
         panelHide(panelProcessing, Me)
         panelShow(panelDiskOperations, Me)
@@ -194,8 +193,7 @@ Public Class sediStartForm
         If userResponce3 = MsgBoxResult.No Then Exit Sub
 
         Try 'DELETE DISK
-            Dim pesDIR As String = SD_Folder & "\" & SD_Partition
-            Directory.Delete(pesDIR, True)
+            Directory.Delete(SD_Folder & "\" & SD_Partition, True)
         Catch ex As Exception
             MsgBox(getTranslation("124"), MsgBoxStyle.Critical, JupiterSettings.softwareTitle)
             Exit Sub
@@ -240,8 +238,7 @@ Public Class sediStartForm
         Dim OPending As String = secretDisk_getOpenDisks()
 
         For i As Integer = 1 To Len(OPending)
-            Dim pendLetter As String = Mid(OPending, i, 1)
-            System.Diagnostics.Process.Start(pendLetter & ":\")
+            System.Diagnostics.Process.Start(Mid(OPending, i, 1) & ":\")
         Next
     End Sub
 
