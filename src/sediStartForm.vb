@@ -65,14 +65,14 @@ Public Class sediStartForm
 
 
 
-            Dim eml As String = readINI("SYSTEM", "MAIN", SD_Folder & "\" & SD_Partition & "\Desktop.ini", "")
-            If Len(eml) > 0 Then
+            Dim savedPassword As String = readINI("SYSTEM", "MAIN", SD_Folder & "\" & SD_Partition & "\Desktop.ini", "")
+            If Len(savedPassword) > 0 Then
                 panelShow(panelAskPassword, Me)
                 Me.Show()
                 TextBox1.Focus()
             End If
 
-            If Len(eml) = 0 Then
+            If Len(savedPassword) = 0 Then
                 panelShow(panelDiskOperations, Me)
             End If
 
@@ -149,11 +149,11 @@ Public Class sediStartForm
 
 
     Private Sub authorization()
-        Dim eml As String = readINI("SYSTEM", "MAIN", SD_Folder & "\" & SD_Partition & "\Desktop.ini", "")
-        If Len(eml) = 0 Then
+        Dim savedPassword As String = readINI("SYSTEM", "MAIN", SD_Folder & "\" & SD_Partition & "\Desktop.ini", "")
+        If Len(savedPassword) = 0 Then
             panelShow(panelDiskOperations, Me)
         Else
-            If Not secretDisk_passwordMatches(TextBox1.Text, eml) Then
+            If Not secretDisk_passwordMatches(TextBox1.Text, savedPassword) Then
                 MsgBox(getTranslation("118"), MsgBoxStyle.Critical, JupiterSettings.softwareTitle)
                 End 'EXIT APP
             Else
@@ -202,14 +202,14 @@ Public Class sediStartForm
     End Sub
 
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click '<-
-        Dim freeLetterRight As String = getFreeLetter(Label1.Text, False)
-        Label1.Text = freeLetterRight
-        Button1.Text = getTranslation("112") & " " & freeLetterRight
-    End Sub
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click '->
-        Dim freeLetterLeft As String = getFreeLetter(Label1.Text, True)
+        Dim freeLetterLeft As String = getFreeLetter(Label1.Text, False)
         Label1.Text = freeLetterLeft
         Button1.Text = getTranslation("112") & " " & freeLetterLeft
+    End Sub
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click '->
+        Dim freeLetterRight As String = getFreeLetter(Label1.Text, True)
+        Label1.Text = freeLetterRight
+        Button1.Text = getTranslation("112") & " " & freeLetterRight
     End Sub
 
     Private Sub whichDisksAreOpen_Tick(sender As Object, e As EventArgs) Handles whichDisksAreOpen.Tick
@@ -310,8 +310,8 @@ Public Class sediStartForm
     End Sub
 
     Private Sub changeLanguageLink_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles changeLanguageLink.LinkClicked 'change language
-        Dim updateStart As New ProcessStartInfo(Application.ExecutablePath, "protocol10")
-        System.Diagnostics.Process.Start(updateStart)
+        Dim languageChoiceStart As New ProcessStartInfo(Application.ExecutablePath, "protocol10")
+        System.Diagnostics.Process.Start(languageChoiceStart)
 
         End 'EXIT APP
     End Sub
