@@ -98,10 +98,10 @@ Public Class sediStartForm
         panelHide(panelDiskOperations, Me)
         panelShow(panelProcessing, Me)
 
-        Dim OPending As String = secretDisk_getOpenDisks()
+        Dim openDisks As String = secretDisk_getOpenDisks()
 
-        For i As Integer = 1 To Len(OPending)
-            secretDisk_closeDisk(Mid(OPending, i, 1))
+        For i As Integer = 1 To Len(openDisks)
+            secretDisk_closeDisk(Mid(openDisks, i, 1))
         Next
 
         panelHide(panelProcessing, Me)
@@ -217,17 +217,17 @@ Public Class sediStartForm
     End Sub
 
     Private Sub whichDisksAreOpenHelper()
-        Dim DO_Disks As String = secretDisk_getOpenDisks()
-        If Len(DO_Disks) = 0 Then
+        Dim openDisks As String = secretDisk_getOpenDisks()
+        If Len(openDisks) = 0 Then
             LinkLabel4.Text = ""
             Button2.Enabled = False
             Button1.Enabled = True
         Else
-            LinkLabel4.Text = getTranslation("104") & " " & DO_Disks
+            LinkLabel4.Text = getTranslation("104") & " " & openDisks
             Button2.Enabled = True
             Button1.Enabled = False
 
-            Button2.Text = getTranslation("113") & " " & DO_Disks
+            Button2.Text = getTranslation("113") & " " & openDisks
         End If
     End Sub
 
@@ -235,10 +235,10 @@ Public Class sediStartForm
         If LinkLabel4.LinkColor = Drawing.Color.Black Then
             Exit Sub
         End If
-        Dim OPending As String = secretDisk_getOpenDisks()
+        Dim openDisks As String = secretDisk_getOpenDisks()
 
-        For i As Integer = 1 To Len(OPending)
-            System.Diagnostics.Process.Start(Mid(OPending, i, 1) & ":\")
+        For i As Integer = 1 To Len(openDisks)
+            System.Diagnostics.Process.Start(Mid(openDisks, i, 1) & ":\")
         Next
     End Sub
 
@@ -276,9 +276,9 @@ Public Class sediStartForm
             Exit Sub
         End If
 
-        Dim Rnd1 As New System.Security.Cryptography.RNGCryptoServiceProvider
+        Dim randomGenerator As New System.Security.Cryptography.RNGCryptoServiceProvider
         Dim rndBytes(3) As Byte
-        Rnd1.GetBytes(rndBytes)
+        randomGenerator.GetBytes(rndBytes)
         Dim newPass As String = CStr(1000000UI + (BitConverter.ToUInt32(rndBytes, 0) Mod 8999999UI))
 
         panelHide(panelAskPassword, Me)
